@@ -139,22 +139,22 @@ Module mdlEnv
         rText = rText & "    ASHRAE分類：" & sData(7)
 
         frmRdata.lblSEdata1.Text = rText
-        frmRdata.lblsMol.Text = "分子量" : frmRdata.lblMol.Text = MolarMass
+        frmRdata.MolecularWeightValueLabel.Text = "分子量" : frmRdata.MolecularWeightLabel.Text = MolarMass
 
         '==物性表示フォームへ表示
-        frmRdata.lblsTC.Text = "臨界温度(" & sTunit & ")"
-        frmRdata.lblsPc.Text = "臨界圧力(" & sPunit & ")"
-        frmRdata.lblsDc.Text = "臨界密度(" & sEunit & "/㎥)"
-        frmRdata.lblsTb.Text = "標準沸点(" & sTunit & ")"
+        frmRdata.CriticalTemperatureValueLabel.Text = "臨界温度(" & sTunit & ")"
+        frmRdata.CriticalPressureValueLabel.Text = "臨界圧力(" & sPunit & ")"
+        frmRdata.CriticalDensityValueLabel.Text = "臨界密度(" & sEunit & "/㎥)"
+        frmRdata.BoilingTemperatureValueLabel.Text = "標準沸点(" & sTunit & ")"
         frmRdata.lblsTtrip.Text = " 三重点(" & sTunit & ")"
 
         ' Temperatures are held in K; with ℃ selected, 374.21 K shows as 101.06. The leading 0
         ' pads values under 10 in magnitude, so 5.2 shows as "05.2".
-        frmRdata.lblTc.Text = (CriticalTemperature - cTunit).ToString("0#.###")
+        frmRdata.CriticalTemperatureLabel.Text = (CriticalTemperature - cTunit).ToString("0#.###")
         ' No format string here, so the full stored precision is shown.
-        frmRdata.lblPc.Text = (CriticalPressure / cPunit)
-        frmRdata.lblDc.Text = (CriticalDensity * cEunit).ToString("#0.##")
-        frmRdata.lblTb0.Text = (BoilingTemperature - cTunit).ToString("0#.###")
+        frmRdata.CriticalPressureLabel.Text = (CriticalPressure / cPunit)
+        frmRdata.CriticalDensityLabel.Text = (CriticalDensity * cEunit).ToString("#0.##")
+        frmRdata.BoilingTemperatureLabel.Text = (BoilingTemperature - cTunit).ToString("0#.###")
 
         ' -999 marks a refrigerant with no triple-point value.
         If Ttrip <> -999 Then
