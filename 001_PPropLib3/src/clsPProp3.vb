@@ -161,7 +161,7 @@ Public Class clsPProp3
     End Sub
 
     Public Sub FT_PD(ByRef P As Double, ByRef D As Double, ByRef T As Double, ByRef XQ As Double)
-        Dim TL As Double, TV As Double, DL As Double, DV As Double, Tlo As Double = 0.5 * Trnmin
+        Dim TL As Double, TV As Double, DL As Double, DV As Double, Tlo As Double = Trnmin
         Dim Thi As Double = 3 * P / (D * MoleculeRadius) + 2 * Tceos
         XQ = 1
         If P < Pceos Then
@@ -339,7 +339,7 @@ Public Class clsPProp3
     ''' <summary>T at pressure P where f (a function of T, zero at the answer) vanishes, on the side that g at saturation gives.</summary>
     Private Function IsoP(P As Double, f As Func(Of Double, Double), g As Func(Of Double, Double, Double)) As Double
         Dim TL As Double, TV As Double, DL As Double, DV As Double
-        Dim Tlo As Double = 0.5 * Trnmin, Thi As Double = 3 * Trnmax
+        Dim Tlo As Double = Trnmin, Thi As Double = 3 * Trnmax
         If P < Pceos Then
             FTsat_P(P, TL, TV, DL, DV)
             If g(TL, DL) >= 0 Then Thi = TL Else Tlo = TV
