@@ -35,7 +35,7 @@ Module mdlRCycle
         '   ------ Get Pressure & Temp. of High pressure side ------
         Select Case iCYCH
             Case 0
-                PH = DCYCH
+                PH = DCYCH * cPunit
                 If (PH <= 0) Or (PH > Prnmax) Then
                     sErr = "高圧側圧力に誤りがあります"
                     Exit Sub
@@ -140,7 +140,7 @@ Module mdlRCycle
 
             Select Case iCYCL
                 Case 0
-                    PL = DCYCL
+                    PL = DCYCL * cPunit
                     If PL > PH Then
                         sErr = "低圧側圧力が高圧側圧力を超えています"
                         Exit Sub
