@@ -386,7 +386,7 @@ Public Class frmMain
 
         ElseIf Tn <> -999 Then '温度
             If ((Tn > Trnmax) Or (Tn < Trnmin)) Then
-                MsgBox("温度の計算可能範囲は" & (Trnmin + cTunit) & " < T <" & (Trnmax + cTunit) & "(" & sTunit & ")です。", MsgBoxStyle.ApplicationModal, "入力エラー")
+                MsgBox("温度の計算可能範囲は" & (Trnmin - cTunit) & " < T <" & (Trnmax - cTunit) & "(" & sTunit & ")です。", MsgBoxStyle.ApplicationModal, "入力エラー")
                 Exit Sub
             End If
 
@@ -986,8 +986,9 @@ Public Class frmMain
 
 
     Private Sub PasteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PasteToolStripMenuItem.Click
-        Dim d As System.Runtime.InteropServices.ComTypes.IDataObject
+        Dim d As IDataObject
         d = System.Windows.Forms.Clipboard.GetDataObject
+        If d.GetDataPresent(DataFormats.Text) Then rtxtAns1.SelectedText = d.GetData(DataFormats.Text)
     End Sub
 
 

@@ -88,7 +88,7 @@ Module mdlEnv
         End With
 
         '==表示領域を設定する
-        frmMain.lblRNo.Text = RegistryNumber & "　　計算可能範囲：温度=" & (Trnmin + cTunit).ToString("#0.00～") & (Trnmax + cTunit).ToString("#0.00") & sTunit & "  圧力= ～" & (Prnmax / cPunit).ToString("#0.0") & sPunit
+        frmMain.lblRNo.Text = RegistryNumber & "　　計算可能範囲：温度=" & (Trnmin - cTunit).ToString("#0.00～") & (Trnmax - cTunit).ToString("#0.00") & sTunit & "  圧力= ～" & (Prnmax / cPunit).ToString("#0.0") & sPunit
 
     End Sub
     Public Sub RData()
@@ -117,7 +117,7 @@ Module mdlEnv
         ' Omega and the range and equation-of-state values are kept unrounded.
         Omega = nData(6)
         Trnmin = nData(7) : Trnmax = nData(8)
-        Drnmax = nData(9) : Prnmax = nData(10)
+        Prnmax = nData(9) : Drnmax = nData(10)
         Tceos = nData(11) : Dceos = nData(12) : Pceos = nData(13)
 
         ' For a blend, Component and ChmiEqu hold the component list and its composition in wt%.
