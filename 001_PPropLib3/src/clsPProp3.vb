@@ -170,7 +170,15 @@ Public Class clsPProp3
         ElseIf D > Dceos Then
             XQ = 0
         End If
-        Dim Dx As Double = D, Px As Double = P
+        Dim Dx As Double = D, Px As Double = P, a As Double, b As Double
+        ' On the liquid side the search starts where the saturated liquid is as dense as D.
+        SatEOS(Tlo, a, b)
+        If XQ = 0 And a > D Then
+            Tlo = Zero(Function(x)
+                           SatEOS(x, a, b)
+                           Return a - Dx
+                       End Function, Trnmin, Tceos)
+        End If
         T = Zero(Function(x) Pres(x, Dx) - Px, Tlo, Thi)
     End Sub
 
