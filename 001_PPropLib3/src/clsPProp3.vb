@@ -153,11 +153,11 @@ Public Class clsPProp3
 #Region "Single phase"
     ''' <summary>Density at (P, T): the liquid root at or above the saturation pressure, else the vapour root.</summary>
     Public Sub FD_PT(ByRef P As Double, ByRef T As Double, ByRef D As Double)
-        Dim DL As Double = 0.000000001, DV As Double = Dhigh(T, P), Tx As Double = T, Px As Double = P
+        Dim DL As Double, DV As Double, lo As Double = 0.000000001, hi As Double = Dhigh(T, P), Tx As Double = T, Px As Double = P
         If T < Tceos Then
-            If P >= SatEOS(T, DL, DV) Then DV = Dhigh(T, P) Else DL = 0.000000001
+            If P >= SatEOS(T, DL, DV) Then lo = DL Else hi = DV
         End If
-        D = Zero(Function(x) Pres(Tx, x) - Px, DL, DV)
+        D = Zero(Function(x) Pres(Tx, x) - Px, lo, hi)
     End Sub
 
     Public Sub FT_PD(ByRef P As Double, ByRef D As Double, ByRef T As Double, ByRef XQ As Double)
@@ -365,11 +365,11 @@ Public Class clsPProp3
             If f(DL) >= 0 Then Dlo = DL : XQ = 0 Else Dhi = DV
         End If
         ' The first sign change going up in density, so a non-monotonic f gives the lowest root.
-        Dim a As Double = Dlo, r As Double = (Dhi / Dlo) ^ (1 / 40)
+        Dim a As Double = Dlo, fa As Double = f(Dlo), r As Double = (Dhi / Dlo) ^ (1 / 40)
         For i As Integer = 1 To 40
-            Dim b As Double = If(i = 40, Dhi, a * r)
-            If f(a) * f(b) <= 0 Then Return Zero(f, a, b)
-            a = b
+            Dim b As Double = If(i = 40, Dhi, a * r), fb As Double = f(b)
+            If fa * fb <= 0 Then Return Zero(f, a, b)
+            a = b : fa = fb
         Next
         Return Zero(f, Dlo, Dhi)
     End Function
