@@ -44,11 +44,11 @@ Public Class ProgramTests
         RemoveHandler dlg.Shown, h
     End Sub
 
-    Private Shared Function Cycle(f As frmMain, iH As Integer, H As String, iL As Integer, L As String, SC As String, SH As String) As String
+    Private Shared Function Cycle(f As frmMain, iH As Integer, H As String, iL As Integer, L As String, SC As String, SH As String, Optional iSC As Integer = 0) As String
         f.冷凍サイクルToolStripMenuItem.PerformClick()
         f.cmbCycH.SelectedIndex = iH : f.txtCycH.Text = H
         f.cmbCycL.SelectedIndex = iL : f.txtCycL.Text = L
-        f.cmbSC.SelectedIndex = 0 : f.txtSC.Text = SC
+        f.cmbSC.SelectedIndex = iSC : f.txtSC.Text = SC
         f.cmbSH.SelectedIndex = 0 : f.txtSH.Text = SH
         f.rtxtAns1.Clear()
         f.btnCyc.PerformClick()
@@ -119,6 +119,21 @@ Public Class ProgramTests
         Assert.DoesNotContain("回収動力", s)
         f.rbtnch.Checked = True
         Assert.Contains("回収動力", Cycle(f, 1, "40", 1, "0", "5", "5"))
+        f.rbtncs.Checked = True
+    End Sub
+
+    <Fact>
+    Public Sub TranscriticalCycleKeepsTheGasCoolerOutletTemperature()
+        Dim f As frmMain = Choose(Main.R744ToolStripMenuItem)
+        For Each low As String() In {New String() {"1", "0"}, New String() {"0", "3.4851"}}
+            For Each isentropic As Boolean In {False, True}
+                f.rbtnch.Checked = isentropic : f.rbtncs.Checked = Not isentropic
+                Dim s As String = Cycle(f, 0, "10", CInt(low(0)), low(1), "35", "5", 1)
+                Assert.Contains("膨張弁入口：10        35.0      289.5", s)
+                Assert.Contains("高圧側露点：  --- 超臨界", s)
+                Assert.Contains("高圧側沸点：  --- 超臨界", s)
+            Next
+        Next
         f.rbtncs.Checked = True
     End Sub
 

@@ -123,8 +123,9 @@ Module mdlRCycle
                     DTH = TH3 - TH4
             End Select
 
-            ' Zero or negative subcooling puts the condenser outlet at the bubble point TH3.
-            If DTH <= 0 Then
+            ' Zero or negative subcooling puts the condenser outlet at the bubble point TH3; above
+            ' the critical pressure (TH3 = -999) the given outlet temperature stands.
+            If DTH <= 0 And TH3 <> -999 Then
                 TH4 = TH3 : DH4 = DH3
             Else
                 subProp.FD_PT(PH, TH4, DH4)
