@@ -135,4 +135,14 @@ Public Class PropTests
         prop.FVis_TD(T, DL, v) : Assert.InRange(v, 1001.6 * 0.97, 1001.6 * 1.03)
         prop.FThC_TD(T, DL, v) : Assert.InRange(v, 598.4 * 0.98, 598.4 * 1.02)
     End Sub
+
+    ''' <summary>R717's dilute gas against Fenghour at 0 °C saturation (170.2 μPa·s liquid, 9.06 vapour).</summary>
+    <Fact>
+    Public Sub AmmoniaViscosityFitsFenghour()
+        Load("R717")
+        Dim T As Double = 273.15, PL As Double, PV As Double, DL As Double, DV As Double, v As Double
+        prop.FPsat_T(T, PL, PV, DL, DV)
+        prop.FVis_TD(T, DL, v) : Assert.InRange(v, 170.2 * 0.99, 170.2 * 1.01)
+        prop.FVis_TD(T, DV, v) : Assert.InRange(v, 9.06 * 0.99, 9.06 * 1.01)
+    End Sub
 End Class
