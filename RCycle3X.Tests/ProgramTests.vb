@@ -132,6 +132,7 @@ Public Class ProgramTests
                 Assert.Contains("膨張弁入口：10        35.0      289.5", s)
                 Assert.Contains("高圧側露点：  --- 超臨界", s)
                 Assert.Contains("高圧側沸点：  --- 超臨界", s)
+                If isentropic Then Assert.Contains("回収動力(容積基準)= 1185.", s)
             Next
         Next
         f.rbtncs.Checked = True

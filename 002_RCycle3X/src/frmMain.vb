@@ -215,7 +215,7 @@ Public Class frmMain
             ' Volumetric values multiply by suction density D1, for example 2000 × 0.5 = 1000 per
             ' m³ of suction vapour.
             Wcv = Wc * D1
-            Wrv = H5 - H6
+            Wrv = Wr * D1
             Hd = H2 - H5
             Whcv = Hd * D1
             Qe = H1 - H6
