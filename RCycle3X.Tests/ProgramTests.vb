@@ -87,6 +87,8 @@ Public Class ProgramTests
         Assert.Contains("169.85～455.00K  圧力= ～70000.0kPa", f.lblRNo.Text)
         Assert.Equal("圧  力(kPa)", f.cmbCycH.Items(0))
         Assert.Equal("密　度(k㏖/㎥)", f.cmbDin2.Items(1))
+        f.R134aToolStripMenuItem.PerformClick()
+        Assert.Contains("ρ=11.776 k㏖/m3", Estimate(f, 0, "1000", 0, "300"))
         Units(False, False, False)
         Assert.Contains("-103.30～181.85℃  圧力= ～70.0MPa", f.lblRNo.Text)
     End Sub

@@ -116,8 +116,8 @@ Public Class frmMain
 
         ' cEunit multiplies H and S inputs and divides density inputs. With a molar mass of 52.02,
         ' 400 kJ/kg becomes 20808 and 1000 kg/m³ becomes about 19.22. The results are divided back
-        ' by cEunit for display.
-        cEunit = MolarMass
+        ' by cEunit for display. On the molar basis it stays 1.
+        If sEunit = "kg" Then cEunit = MolarMass
 
         ' The "#0.00～" format carries the tilde as a literal, giving "min～max" in the chosen unit.
         ' With an offset of 273.15, 200 K shows as -73.15.
