@@ -40,6 +40,15 @@ Public Class PropTests
         prop.FKappa_TD(T, DV, v) : Assert.InRange(v, 1.0, 1.05)
     End Sub
 
+    ''' <summary>R744's non-analytic terms at τ = 1 exactly (T = Tred, δ ≠ 1), against τ just off 1.</summary>
+    <Fact>
+    Public Sub NonAnalyticTermsCountAtTheReducingTemperature()
+        Dim n() As Double = Load("R744")
+        Dim T As Double = n(11), T2 As Double = n(11) * (1 + 0.000000001), D As Double = 1.1 * n(12), W As Double, W2 As Double
+        prop.FW_TD(T, D, W) : prop.FW_TD(T2, D, W2)
+        Assert.Equal(1, W / W2, 6)
+    End Sub
+
     ''' <summary>Each flash returns the (T, D) it came from: liquid, vapour and supercritical states.</summary>
     <Fact>
     Public Sub FlashesRoundTripOnEachSide()

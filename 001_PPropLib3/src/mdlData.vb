@@ -31,7 +31,7 @@ Module mdlData
         ' following marker. A row count that disagrees with the rows actually present shifts every
         ' later section. Reading stops before a row that is exactly "◆End", or after the last
         ' record.
-        Do While nRec >= i + 1 And RecData(i + 1, 1) <> "◆End"
+        Do While nRec >= i + 1 AndAlso RecData(i + 1, 1) <> "◆End"
             i = i + 1
 
             ' Markers are matched on their first three characters only, so text after the two
@@ -632,33 +632,35 @@ Module mdlData
         Dim strFName As String = "Dbr3.fld;"
         adoConn3 = CreateObject("ADODB.Connection")
         adoConn3.Open("Provider=Microsoft.ACE.OLEDB.12.0; Data source=" & strFName & strCn)
+        Try
+            adoRS3 = CreateObject("ADODB.Recordset")
+            adoRS3.CursorLocation = 3
+            sql = "SELECT * FROM [" & Replace(TableName, "]", "]]") & "]"
+            adoRS3.Open(sql, adoConn3)
 
-        adoRS3 = CreateObject("ADODB.Recordset")
-        adoRS3.CursorLocation = 3
-        sql = "SELECT * FROM [" & Replace(TableName, "]", "]]") & "]"
-        adoRS3.Open(sql, adoConn3)
+            nField = adoRS3.Fields.Count
+            nTRec = adoRS3.RecordCount
+            nRec = CInt(nTRec)
 
-        nField = adoRS3.Fields.Count
-        nTRec = adoRS3.RecordCount
-        nRec = CInt(nTRec)
+            If nTRec > 0 Then
+                Dim Record
+                Record = adoRS3.GetRows
 
-        If nTRec > 0 Then
-            Dim Record
-            Record = adoRS3.GetRows
+                For i = 0 To nTRec - 1
+                    For j = 0 To nField - 1
+                        Try
+                            RData(i + 1, j + 1) = Record(j, i)
+                        Catch ex As Exception
+                            RData(i + 1, j + 1) = "-999"
+                        End Try
 
-            For i = 0 To nTRec - 1
-                For j = 0 To nField - 1
-                    Try
-                        RData(i + 1, j + 1) = Record(j, i)
-                    Catch ex As Exception
-                        RData(i + 1, j + 1) = "-999"
-                    End Try
+                    Next j
+                Next i
 
-                Next j
-            Next i
-
-        End If
-        adoConn3.Close()
+            End If
+        Finally
+            adoConn3.Close()
+        End Try
 
         adoRS3 = Nothing
         adoConn3 = Nothing
@@ -687,41 +689,43 @@ Module mdlData
 
         adoConn3 = CreateObject("ADODB.Connection")
         adoConn3.Open(strCn1)
+        Try
+            adoRS3 = CreateObject("ADODB.Recordset")
+            ' 3 selects a client-side cursor, which makes RecordCount give the real row count; that
+            ' count sizes nRec and the copy loop.
+            adoRS3.CursorLocation = 3
+            ' Doubling any "]" keeps the whole name inside one bracketed identifier.
+            sql = "SELECT * FROM [" & Replace(TableName, "]", "]]") & "]"
+            adoRS3.Open(sql, adoConn3)
 
-        adoRS3 = CreateObject("ADODB.Recordset")
-        ' 3 selects a client-side cursor, which makes RecordCount give the real row count; that
-        ' count sizes nRec and the copy loop.
-        adoRS3.CursorLocation = 3
-        ' Doubling any "]" keeps the whole name inside one bracketed identifier.
-        sql = "SELECT * FROM [" & Replace(TableName, "]", "]]") & "]"
-        adoRS3.Open(sql, adoConn3)
+            nField = adoRS3.Fields.Count
+            nTRec = adoRS3.RecordCount
+            nRec = CInt(nTRec)
 
-        nField = adoRS3.Fields.Count
-        nTRec = adoRS3.RecordCount
-        nRec = CInt(nTRec)
+            If nTRec > 0 Then
+                Dim Record
+                Record = adoRS3.GetRows
 
-        If nTRec > 0 Then
-            Dim Record
-            Record = adoRS3.GetRows
+                For i = 0 To nTRec - 1
+                    For j = 0 To nField - 1
+                        Try
+                            ' GetRows returns its array indexed (field, record), so the indices are
+                            ' swapped here. Rows and columns are written from 1, leaving row 0 and
+                            ' column 0 of RData unused.
+                            RData(i + 1, j + 1) = Record(j, i)
+                        Catch ex As Exception
+                            ' A cell that cannot be converted to String, such as a Null field, is
+                            ' stored as "-999", so a caller that parses it as a number reads -999.
+                            RData(i + 1, j + 1) = "-999"
+                        End Try
 
-            For i = 0 To nTRec - 1
-                For j = 0 To nField - 1
-                    Try
-                        ' GetRows returns its array indexed (field, record), so the indices are
-                        ' swapped here. Rows and columns are written from 1, leaving row 0 and
-                        ' column 0 of RData unused.
-                        RData(i + 1, j + 1) = Record(j, i)
-                    Catch ex As Exception
-                        ' A cell that cannot be converted to String, such as a Null field, is
-                        ' stored as "-999", so a caller that parses it as a number reads -999.
-                        RData(i + 1, j + 1) = "-999"
-                    End Try
+                    Next j
+                Next i
 
-                Next j
-            Next i
-
-        End If
-        adoConn3.Close()
+            End If
+        Finally
+            adoConn3.Close()
+        End Try
 
         adoRS3 = Nothing
         adoConn3 = Nothing
@@ -745,19 +749,21 @@ Module mdlData
         ' that GetData uses.
         Cn.ConnectionString = My.Settings.AccesCn
         Cn.Open()
-        i = 0
+        Try
+            i = 0
 
-        ' The restriction array is catalog, schema, table name and table type; only rows whose
-        ' type matches "Table" are returned.
-        dt = Cn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "Table"})
+            ' The restriction array is catalog, schema, table name and table type; only rows whose
+            ' type matches "Table" are returned.
+            dt = Cn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "Table"})
 
-        For Each drow In dt.Rows
-            ' Column 2 of the Tables schema rowset is TABLE_NAME.
-            tRefNos(i) = CStr(drow(2))
-            i = CShort(i + 1)
-        Next drow
-
-        Cn.Close()
+            For Each drow In dt.Rows
+                ' Column 2 of the Tables schema rowset is TABLE_NAME.
+                tRefNos(i) = CStr(drow(2))
+                i = CShort(i + 1)
+            Next drow
+        Finally
+            Cn.Close()
+        End Try
     End Sub
 
 

@@ -235,9 +235,8 @@ Module mdlHelmFun
             + mdlPublic.FrTable3(i, 2) * (mdlPublic.FrTable3(i, 2) - 1))
         Next i
         For i = 0 To mdlPublic.FrCounts(4) - 1
-            ' If either Del = 1 or Tau = 1, this row contributes nothing. At Del = 1, the division
-            ' by dum below would be by zero.
-            If Del <> 1 And Tau <> 1 Then
+            ' At Del = 1 this row contributes nothing: the division by dum below would be by zero.
+            If Del <> 1 Then
                 dum = Del - 1
                 dee = dum * dum
                 beta = 1 - Tau + mdlPublic.FrTable4(i, 4) * (dee ^ (1 / (2 * mdlPublic.FrTable4(i, 3))))
