@@ -64,6 +64,18 @@ Public Class ProgramTests
         Return f.rtxtAns1.Text
     End Function
 
+    ''' <summary>Runs act and closes the 入力エラー message it raises; tells whether one came up.</summary>
+    Private Shared Function InputError(act As Action) As Boolean
+        Dim seen As Boolean = False, t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each w As Form In Application.OpenForms
+                                   If w.Text = "入力エラー" Then seen = True : w.Close() : Exit For
+                               Next
+                           End Sub
+        t.Start() : act() : t.Dispose()
+        Return seen
+    End Function
+
     <Fact>
     Public Sub StartOpensWithR32AndItsRangeInCelsius()
         Dim f As frmMain = Main
@@ -154,6 +166,16 @@ Public Class ProgramTests
         Assert.Contains("H =200 kJ/kg", s)
         s = Estimate(f, 0, "1", 0, "50")
         Assert.Contains("気　相", s)
+        ' Each given value is checked: a temperature beside a pressure, a density beside a temperature.
+        Assert.True(InputError(Sub() s = Estimate(f, 0, "1", 0, "500")))
+        Assert.Equal("", s)
+        Assert.True(InputError(Sub() s = Estimate(f, 1, "20", 1, "5000")))
+        Assert.Equal("", s)
+        ' RProp's (P, S) beyond the saturated vapour is vapour.
+        Dim TK(2) As Double, PK(2) As Double, D(2) As Double, H(2) As Double, Sn(2) As Double, Cp(2) As Double, Cv(2) As Double, XQ As Double
+        PK(0) = 1000 : Sn(0) = 1.8 * mdlProp.MolarMass
+        mdlProp.RProp("PS", TK, PK, D, H, Sn, Cp, Cv, XQ)
+        Assert.Equal(1.0, XQ)
     End Sub
 
     <Fact>

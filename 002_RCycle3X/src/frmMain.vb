@@ -255,7 +255,7 @@ Public Class frmMain
                 StrOut = ("  圧縮仕事(質量基準)= " & (Wc / cEunit).ToString("####0.0 kJ/k㏖") & "             ").Substring(0, 28 - Degt)
                 rtxtAns1.SelectedText = StrOut & "  圧縮仕事(容積基準)= " & Wcv.ToString("####0.0 kJ/㎥") & vbCrLf
                 If Wr > 0 Then
-                    StrOut = ("  回収動力(モル基準)= " & (Wr * cEunit).ToString("####0.0 kJ/k㏖") & "             ").Substring(0, 28 - Degt)
+                    StrOut = ("  回収動力(モル基準)= " & (Wr / cEunit).ToString("####0.0 kJ/k㏖") & "             ").Substring(0, 28 - Degt)
                     rtxtAns1.SelectedText = StrOut & "  回収動力(容積基準)= " & Wrv.ToString("####0.0 kJ/㎥") & vbCrLf
                 End If
 
@@ -383,15 +383,15 @@ Public Class frmMain
                 MsgBox("圧力の計算可能範囲は P <" & (Prnmax / cPunit) & "(" & sPunit & ")です。", MsgBoxStyle.ApplicationModal, "入力エラー")
                 Exit Sub
             End If
-
-        ElseIf Tn <> -999 Then '温度
+        End If
+        If Tn <> -999 Then '温度
             If ((Tn > Trnmax) Or (Tn < Trnmin)) Then
                 MsgBox("温度の計算可能範囲は" & (Trnmin - cTunit) & " < T <" & (Trnmax - cTunit) & "(" & sTunit & ")です。", MsgBoxStyle.ApplicationModal, "入力エラー")
                 Exit Sub
             End If
-
-        ElseIf Dr < -999 Then '密度
-            If ((Dr > Drnmax * MolarMass) Or (Dr < 0)) Then
+        End If
+        If Dr <> -999 Then '密度
+            If ((Dr > Drnmax) Or (Dr < 0)) Then
                 MsgBox("密度の計算可能範囲は ρ <" & (Drnmax * cEunit) & "(" & sEunit & "/㎥)です。", MsgBoxStyle.ApplicationModal, "入力エラー")
                 Exit Sub
             End If
@@ -471,7 +471,7 @@ Public Class frmMain
                 rtxtAns1.SelectedText = "     　  ：" & StrOut & vbCrLf
 
             Case "TD" '温度、密度入力
-                StrOut = "【" & RegistryNumber & "】 T=" & Tn - cTunit & " " & sTunit & "  ρ=" & Din2 & " kg/" & sEunit & sTunit & vbCrLf
+                StrOut = "【" & RegistryNumber & "】 T=" & Tn - cTunit & " " & sTunit & "  ρ=" & Din2 & " " & sEunit & "/㎥" & vbCrLf
                 rtxtAns1.AppendText(Environment.NewLine & StrOut.ToString) '読み込んで判定
 
                 ' Density is compared with the saturated densities at Tn. Denser than liquid is
@@ -1023,6 +1023,7 @@ Public Class frmMain
 
         ' プリントダイアログの設定
         Dim pdialog As New System.Windows.Forms.PrintDialog
+        pdialog.Document = pd
 
         ' プリントダイアログを表示する
         If pdialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
@@ -1108,6 +1109,7 @@ Public Class frmMain
             '全部印刷していない時
             e.HasMorePages = True
         End If
+        fnt.Dispose()
     End Sub
 
     Private Sub 計算結果の保存SToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 計算結果の保存SToolStripMenuItem.Click

@@ -270,7 +270,6 @@ Module mdlProp
                     state = 3
                     XQ = 1
                 End If
-                XQ = 0
                 Select Case state
                     Case 0
                         subProp.FVLeq_PS(PK(0), S(0), XQ, TK(0), D(0), H(0), H(1), H(2), S(1), S(2), D(1), D(2), Cp(1), Cp(2))

@@ -259,7 +259,7 @@ Module mdlRCycle
                 ' Compression keeps entropy. An entropy below the dew value at PH means a wet
                 ' discharge, so a two-phase flash is used.
                 If (PH <= CriticalPressure) And (SH1 < SH2) Then
-                    subProp.FVLeq_PS(PH, SH1, xQ2, TH1, DH1, HH1, VL1, KL1, HLQ, KV1, HLQ, HVQ, SLQ, SVQ)
+                    subProp.FVLeq_PS(PH, SH1, xQ2, TH1, DH1, HH1, VL1, KL1, VV1, KV1, HLQ, HVQ, SLQ, SVQ)
                 Else
                     subProp.FTD_PS(PH, SH1, TH1, DH1) ' enthalpy after compression
                     subProp.FH_TD(TH1, DH1, HH1)
@@ -325,6 +325,7 @@ Module mdlRCycle
         Dim Sl As Double, Sv As Double
         Dim CpDl As Double, CpDv As Double
         Dim CvDl As Double, CvDv As Double
+        Dim VisL As Double, VisV As Double
 
         ' Mode strings longer than one character, and letters other than P and T, leave every
         ' output untouched.
@@ -346,8 +347,8 @@ Module mdlRCycle
                     subProp.FCp_TD(TempV, Dv, CpDv)
                     subProp.FCv_TD(TempL, Dl, CvDl)
                     subProp.FCv_TD(TempV, Dv, CvDv)
-                    subProp.FVis_TD(TempL, Dl, CvDl)
-                    subProp.FCv_TD(TempV, Dv, CvDv)
+                    subProp.FVis_TD(TempL, Dl, VisL)
+                    subProp.FVis_TD(TempV, Dv, VisV)
             End Select
         End If
 
@@ -547,11 +548,11 @@ Module mdlRCycle
         Dim wl As Double, wv As Double
         Dim VisL As Double, VisV As Double
         Dim ThcL As Double, ThcV As Double
+        frmMain.rtxtAns1.Clear()
         frmMain.rtxtAns1.SelectedText = "  test mode" & vbCrLf
 
         Tr = Trnmin
 
-        frmMain.rtxtAns1.Clear()
         Select Case Data1
             Case -888
                 Do
