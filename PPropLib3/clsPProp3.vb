@@ -51,14 +51,14 @@ Public Class clsPProp3
     End Sub
 
     Public Sub FCv_TD(ByRef T As Double, ByRef D As Double, ByRef Cv As Double)
-        Cv = -MoleculeRadius * Ftt(T, D)
+        Cv = -GasConstant * Ftt(T, D)
     End Sub
 
     Public Sub FCp_TD(ByRef T As Double, ByRef D As Double, ByRef Cp As Double)
         Dim tau As Double = Tred / T, del As Double = D / Dred
         Dim a As Double = ResidualDerivativeDelta(tau, del)
         Dim c As Double = 1 + a - ResidualMixedDerivative(tau, del)
-        Cp = MoleculeRadius * (-Ftt(T, D) + c * c / (1 + 2 * a + ResidualSecondDeltaDerivative(tau, del)))
+        Cp = GasConstant * (-Ftt(T, D) + c * c / (1 + 2 * a + ResidualSecondDeltaDerivative(tau, del)))
     End Sub
 
     ''' <summary>Speed of sound, m/s.</summary>
@@ -66,7 +66,7 @@ Public Class clsPProp3
         Dim tau As Double = Tred / T, del As Double = D / Dred
         Dim a As Double = ResidualDerivativeDelta(tau, del)
         Dim c As Double = 1 + a - ResidualMixedDerivative(tau, del)
-        W = Math.Sqrt(MoleculeRadius * T / (MolecularWeight / 1000) * (1 + 2 * a + ResidualSecondDeltaDerivative(tau, del) - c * c / Ftt(T, D)))
+        W = Math.Sqrt(GasConstant * T / (MolecularWeight / 1000) * (1 + 2 * a + ResidualSecondDeltaDerivative(tau, del) - c * c / Ftt(T, D)))
     End Sub
 
     ''' <summary>The isentropic exponent w²·ρ/p.</summary>
@@ -100,17 +100,17 @@ Public Class clsPProp3
         For i As Integer = 0 To ThermalConductivityCount - 1
             ThC += ThermalConductivityTable(i, 0) * tau ^ ThermalConductivityTable(i, 1) * del ^ ThermalConductivityTable(i, 2)
         Next
-        If KinematicCoefficient = 0 Then Exit Sub
+        If cXi0 = 0 Then Exit Sub
         Dim Tr As Double = tTRef
         Dim chi As Double = Pceos * D / Dceos ^ 2 * (1 / PressureDerivativeDensity(T, D) - Tr / T / PressureDerivativeDensity(Tr, D))
         If chi <= 0 Then Exit Sub
-        Dim xi As Double = KinematicCoefficient * (chi / cGanmaL) ^ (ShapeCoefficient / cganmas)
+        Dim xi As Double = cXi0 * (chi / cGanmaL) ^ (cNu / cganmas)
         Dim Cp As Double, Cv As Double, Vis As Double
         FCp_TD(T, D, Cp) : FCv_TD(T, D, Cv) : FVis_TD(T, D, Vis)
-        Dim qx As Double = QuadrupoleCoefficient * xi
+        Dim qx As Double = cqD * xi
         Dim om As Double = 2 / Math.PI * ((Cp - Cv) / Cp * Math.Atan(qx) + Cv / Cp * qx)
         Dim om0 As Double = 2 / Math.PI * (1 - Math.Exp(-1 / (1 / qx + (qx * Dceos / D) ^ 2 / 3)))
-        ThC += D * 1000 * Cp * IdealGasCoefficient * 1.380649E-23 * T / (6 * Math.PI * Vis * 0.000001 * xi) * (om - om0) * 1000
+        ThC += D * 1000 * Cp * cR0 * 1.380649E-23 * T / (6 * Math.PI * Vis * 0.000001 * xi) * (om - om0) * 1000
     End Sub
 #End Region
 
@@ -121,7 +121,7 @@ Public Class clsPProp3
     ''' </summary>
     Public Sub FPsat_T(ByRef T As Double, ByRef PL As Double, ByRef PV As Double, ByRef DL As Double, ByRef DV As Double)
         If CasNumber = "MIX" Then
-            PL = Anc(BubbleHeatCapacity, T) : PV = Anc(DewHeatCapacity, T)
+            PL = Anc(BubblePressureTable, T) : PV = Anc(DewPressureTable, T)
             FD_PT(PL, T, DL) : FD_PT(PV, T, DV)
         Else
             PL = SatEOS(T, DL, DV) : PV = PL
@@ -131,12 +131,12 @@ Public Class clsPProp3
     ''' <summary>Saturation at P: bubble temperature TL and dew temperature TV (equal for a pure refrigerant).</summary>
     Public Sub FTsat_P(ByRef P As Double, ByRef TL As Double, ByRef TV As Double, ByRef DL As Double, ByRef DV As Double)
         If CasNumber = "MIX" Then
-            TL = AncT(BubbleHeatCapacity, P) : TV = AncT(DewHeatCapacity, P)
+            TL = AncT(BubblePressureTable, P) : TV = AncT(DewPressureTable, P)
             FD_PT(P, TL, DL) : FD_PT(P, TV, DV)
         ElseIf P >= Pceos Then
             TL = Tceos : TV = Tceos : DL = Dceos : DV = Dceos
         Else
-            Dim T0 As Double = AncT(BubbleHeatCapacity, P), Dl1 As Double, Dv1 As Double, Px As Double = P
+            Dim T0 As Double = AncT(BubblePressureTable, P), Dl1 As Double, Dv1 As Double, Px As Double = P
             TL = Zero(Function(x) Math.Log(SatEOS(x, Dl1, Dv1) / Px), T0 * 0.98, Math.Min(T0 * 1.02, Tceos))
             TV = TL
             SatEOS(TL, DL, DV)
@@ -162,7 +162,7 @@ Public Class clsPProp3
 
     Public Sub FT_PD(ByRef P As Double, ByRef D As Double, ByRef T As Double, ByRef XQ As Double)
         Dim TL As Double, TV As Double, DL As Double, DV As Double, Tlo As Double = Trnmin
-        Dim Thi As Double = 3 * P / (D * MoleculeRadius) + 2 * Tceos
+        Dim Thi As Double = 3 * P / (D * GasConstant) + 2 * Tceos
         XQ = 1
         If P < Pceos Then
             FTsat_P(P, TL, TV, DL, DV)
@@ -267,17 +267,17 @@ Public Class clsPProp3
 
 #Region "Helpers"
     Private Function Pres(T As Double, D As Double) As Double
-        Return D * MoleculeRadius * T * (1 + ResidualDerivativeDelta(Tred / T, D / Dred))
+        Return D * GasConstant * T * (1 + ResidualDerivativeDelta(Tred / T, D / Dred))
     End Function
 
     Private Function Enth(T As Double, D As Double) As Double
         Dim tau As Double = Tred / T, del As Double = D / Dred
-        Return MoleculeRadius * T * (1 + IdealDerivativeTau(T) + ResidualDerivativeTau(tau, del) + ResidualDerivativeDelta(tau, del))
+        Return GasConstant * T * (1 + IdealDerivativeTau(T) + ResidualDerivativeTau(tau, del) + ResidualDerivativeDelta(tau, del))
     End Function
 
     Private Function Entr(T As Double, D As Double) As Double
         Dim tau As Double = Tred / T, del As Double = D / Dred
-        Return MoleculeRadius * (IdealDerivativeTau(T) + ResidualDerivativeTau(tau, del) - IdealEnergy(T, D) - ResidualEnergy(tau, del))
+        Return GasConstant * (IdealDerivativeTau(T) + ResidualDerivativeTau(tau, del) - IdealEnergy(T, D) - ResidualEnergy(tau, del))
     End Function
 
     ''' <summary>τ²·∂²φ/∂τ², ideal and residual.</summary>

@@ -60,7 +60,7 @@ Module mdlData
                     EquationOfStateName = RecData(i, 1)
                     Tred = Double.Parse(RecData(i, 2))
                     Dred = Double.Parse(RecData(i, 3))
-                    MoleculeRadius = Double.Parse(RecData(i, 4))
+                    GasConstant = Double.Parse(RecData(i, 4))
                     Trnmin = Double.Parse(RecData(i, 5))
                     Trnmax = Double.Parse(RecData(i, 6))
                     Prnmax = Double.Parse(RecData(i, 7))
@@ -144,17 +144,17 @@ Module mdlData
                     nPdew = BubblePointPressureCount
                     For j = 0 To BubblePointPressureCount - 1
                         i = i + 1
-                        BubbleHeatCapacity(j, 0) = CDbl(RecData(i, 2))
-                        BubbleHeatCapacity(j, 1) = CDbl(RecData(i, 3))
+                        BubblePressureTable(j, 0) = CDbl(RecData(i, 2))
+                        BubblePressureTable(j, 1) = CDbl(RecData(i, 3))
                         ' CasNumber comes from the "◆Bd" section, so that section must come before
                         ' "◆Ps". A "MIX" row carries separate dew coefficients in columns 4 and 5;
                         ' for any other refrigerant the dew table repeats the bubble one.
                         If CasNumber = "MIX" Then
-                            DewHeatCapacity(j, 0) = CDbl(RecData(i, 4))
-                            DewHeatCapacity(j, 1) = CDbl(RecData(i, 5))
+                            DewPressureTable(j, 0) = CDbl(RecData(i, 4))
+                            DewPressureTable(j, 1) = CDbl(RecData(i, 5))
                         Else
-                            DewHeatCapacity(j, 0) = CDbl(RecData(i, 2))
-                            DewHeatCapacity(j, 1) = CDbl(RecData(i, 3))
+                            DewPressureTable(j, 0) = CDbl(RecData(i, 2))
+                            DewPressureTable(j, 1) = CDbl(RecData(i, 3))
                         End If
                     Next j
 
@@ -269,17 +269,17 @@ Module mdlData
                     ' Seven single-value rows follow the table in this fixed order; each is read
                     ' from column 2.
                     i = i + 1
-                    QuadrupoleCoefficient = CDbl(RecData(i, 2))
+                    cqD = CDbl(RecData(i, 2))
                     i = i + 1
-                    ShapeCoefficient = CDbl(RecData(i, 2))
+                    cNu = CDbl(RecData(i, 2))
                     i = i + 1
                     cGanmaL = CDbl(RecData(i, 2))
                     i = i + 1
-                    KinematicCoefficient = CDbl(RecData(i, 2))
+                    cXi0 = CDbl(RecData(i, 2))
                     i = i + 1
                     cganmas = CDbl(RecData(i, 2))
                     i = i + 1
-                    IdealGasCoefficient = CDbl(RecData(i, 2))
+                    cR0 = CDbl(RecData(i, 2))
                     i = i + 1
                     tTRef = CDbl(RecData(i, 2))
                 Case "◆En"
@@ -311,7 +311,7 @@ Module mdlData
             Tr = SecondaryCriticalTemperature / Tceos : h = 1 - Tr
             wk1 = 0
             For j = 0 To BubblePointPressureCount - 1
-                wk1 = wk1 + BubbleHeatCapacity(j, 0) * (h ^ BubbleHeatCapacity(j, 1))
+                wk1 = wk1 + BubblePressureTable(j, 0) * (h ^ BubblePressureTable(j, 1))
             Next j
 
             wk1 = wk1 / Tr
@@ -361,7 +361,7 @@ Module mdlData
         EquationOfStateName = RecData(i, 1)
         Tred = Double.Parse(RecData(i, 2))
         Dred = Double.Parse(RecData(i, 3))
-        MoleculeRadius = Double.Parse(RecData(i, 4))
+        GasConstant = Double.Parse(RecData(i, 4))
         Trnmin = Double.Parse(RecData(i, 5))
         Trnmax = Double.Parse(RecData(i, 6))
         Prnmax = Double.Parse(RecData(i, 7))
@@ -449,14 +449,14 @@ Module mdlData
                     nPdew = BubblePointPressureCount
                     For j = 0 To BubblePointPressureCount - 1
                         i = i + 1
-                        BubbleHeatCapacity(j, 0) = CDbl(RecData(i, 2))
-                        BubbleHeatCapacity(j, 1) = CDbl(RecData(i, 3))
+                        BubblePressureTable(j, 0) = CDbl(RecData(i, 2))
+                        BubblePressureTable(j, 1) = CDbl(RecData(i, 3))
                         If CasNumber = "MIX" Then
-                            DewHeatCapacity(j, 0) = CDbl(RecData(i, 4))
-                            DewHeatCapacity(j, 1) = CDbl(RecData(i, 5))
+                            DewPressureTable(j, 0) = CDbl(RecData(i, 4))
+                            DewPressureTable(j, 1) = CDbl(RecData(i, 5))
                         Else
-                            DewHeatCapacity(j, 0) = CDbl(RecData(i, 2))
-                            DewHeatCapacity(j, 1) = CDbl(RecData(i, 3))
+                            DewPressureTable(j, 0) = CDbl(RecData(i, 2))
+                            DewPressureTable(j, 1) = CDbl(RecData(i, 3))
                         End If
                     Next j
 
@@ -567,17 +567,17 @@ Module mdlData
                         ThermalConductivityTable(j, 2) = CDbl(RecData(i, 4))
                     Next j
                     i = i + 1
-                    QuadrupoleCoefficient = CDbl(RecData(i, 2))
+                    cqD = CDbl(RecData(i, 2))
                     i = i + 1
-                    ShapeCoefficient = CDbl(RecData(i, 2))
+                    cNu = CDbl(RecData(i, 2))
                     i = i + 1
                     cGanmaL = CDbl(RecData(i, 2))
                     i = i + 1
-                    KinematicCoefficient = CDbl(RecData(i, 2))
+                    cXi0 = CDbl(RecData(i, 2))
                     i = i + 1
                     cganmas = CDbl(RecData(i, 2))
                     i = i + 1
-                    IdealGasCoefficient = CDbl(RecData(i, 2))
+                    cR0 = CDbl(RecData(i, 2))
                     i = i + 1
                     tTRef = CDbl(RecData(i, 2))
                 Case "◆En"
@@ -603,7 +603,7 @@ Module mdlData
             Tr = SecondaryCriticalTemperature / Tceos : h = 1 - Tr
             wk1 = 0
             For j = 0 To BubblePointPressureCount - 1
-                wk1 = wk1 + BubbleHeatCapacity(j, 0) * (h ^ BubbleHeatCapacity(j, 1))
+                wk1 = wk1 + BubblePressureTable(j, 0) * (h ^ BubblePressureTable(j, 1))
             Next j
 
             wk1 = wk1 / Tr

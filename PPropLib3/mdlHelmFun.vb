@@ -612,9 +612,9 @@ Module mdlHelmFun
         Del = D / mdlPublic.Dred
         dum1 = ResidualDerivativeDelta(Tau, Del)
         dum2 = ResidualSecondDeltaDerivative(Tau, Del)
-        ' This equals MoleculeRadius·T·(1 + 2·dum1 + dum2), since dum1 is δ·φr_δ and dum2 is
-        ' δ²·φr_δδ. With all residual sums zero it reduces to MoleculeRadius·T.
-        r = mdlPublic.MoleculeRadius * T * (1 + dum1) + mdlPublic.MoleculeRadius * T * (dum1 + dum2)
+        ' This equals GasConstant·T·(1 + 2·dum1 + dum2), since dum1 is δ·φr_δ and dum2 is
+        ' δ²·φr_δδ. With all residual sums zero it reduces to GasConstant·T.
+        r = mdlPublic.GasConstant * T * (1 + dum1) + mdlPublic.GasConstant * T * (dum1 + dum2)
         PressureDerivativeDensity = r
     End Function
 
@@ -654,10 +654,10 @@ Module mdlHelmFun
         Del = D / mdlPublic.Dred
         Tau = mdlPublic.Tred / T
         dum1 = ResidualDerivativeDelta(Tau, Del)
-        ' ln(Fug/P) = φr + δ·φr_δ - ln(P/(D·MoleculeRadius·T)), and dum1 is already δ·φr_δ. P and
+        ' ln(Fug/P) = φr + δ·φr_δ - ln(P/(D·GasConstant·T)), and dum1 is already δ·φr_δ. P and
         ' D must be positive for the log. Example: with zero residual sums and P =
-        ' D·MoleculeRadius·T, GRT = 0 and Fug = P.
-        GRT = -Math.Log(P / D / mdlPublic.MoleculeRadius / T) + ResidualEnergy(Tau, Del) + dum1
+        ' D·GasConstant·T, GRT = 0 and Fug = P.
+        GRT = -Math.Log(P / D / mdlPublic.GasConstant / T) + ResidualEnergy(Tau, Del) + dum1
         Fug = Math.Exp(GRT) * P
     End Sub
 

@@ -35,7 +35,7 @@ Module mdlPublic
     Public EquationOfStateName As String
     Public Dred As Double
     Public Tred As Double
-    Public MoleculeRadius As Double
+    Public GasConstant As Double
     Public F0Index As Integer
     Public FrtCount As Integer
     Public BubblePointPressureCount As Integer
@@ -54,12 +54,12 @@ Module mdlPublic
     Public Tredthc As Double
     Public Dredthc As Double
     Public ThermalConductivityCount As Integer
-    Public QuadrupoleCoefficient As Double
-    Public ShapeCoefficient As Double
+    Public cqD As Double
+    Public cNu As Double
     Public cGanmaL As Double
-    Public KinematicCoefficient As Double
+    Public cXi0 As Double
     Public cganmas As Double
-    Public IdealGasCoefficient As Double
+    Public cR0 As Double
     Public tTRef As Double
     Public Tredvis As Double
     Public Dredvis As Double
@@ -91,8 +91,8 @@ Module mdlPublic
     Public FrTable2(10, 8) As Double
     Public FrTable3(10, 9) As Double
     Public FrTable4(10, 8) As Double
-    Public BubbleHeatCapacity(10, 1) As Double
-    Public DewHeatCapacity(10, 1) As Double
+    Public BubblePressureTable(10, 1) As Double
+    Public DewPressureTable(10, 1) As Double
     Public cDdew(10, 1) As Double
     Public BubbleDensityTable(10, 1) As Double
     ''' <summary>
