@@ -1,7 +1,6 @@
 Option Explicit On
 
 Module mdlData
-    Public Property MessageBox As Object
 
     ''' <summary>
     ''' Loads refrigerant RName's table into the module's shared variables, finding each section by
@@ -18,8 +17,6 @@ Module mdlData
         Dim RecData(300, 16) As String
         Dim strSP As String
         Dim wk1 As Double
-
-        Dim vis(20) As String
 
         Call GetData(RName, nRec, RecData)
 
@@ -339,8 +336,6 @@ Module mdlData
         Dim RecData(300, 16) As String
         Dim strSP As String
         Dim wk1 As Double
-
-        Dim vis(20) As String
 
         Call GetData(RName, nRec, RecData)
 
