@@ -112,9 +112,9 @@ Public Class ProgramTests
         CloseWhenShown(r, Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.lblRNo, {EventArgs.Empty}))
         Assert.Contains("CAS番号：811-97-2", r.lblRName1.Text)
         Assert.Contains("ASHRAE分類：A1", r.lblSEdata1.Text)
-        Assert.Equal("102.032", r.MolecularWeightLabel.Text)
-        Assert.Equal("臨界温度(℃)", r.CriticalTemperatureValueLabel.Text)
-        Assert.Equal("101.06", r.CriticalTemperatureLabel.Text)
+        Assert.Equal("102.032", r.MolecularWeightValueLabel.Text)
+        Assert.Equal("臨界温度(℃)", r.CriticalTemperatureLabel.Text)
+        Assert.Equal("101.06", r.CriticalTemperatureValueLabel.Text)
         Assert.Contains("TillnerRoth", r.txtReferx.Text)
         Assert.Contains("◆粘性率" & vbCrLf & "・Huber", r.txtReferx.Text)
         ' The pressure range stays a pressure after the dialog.

@@ -26,18 +26,18 @@ Partial Class frmRdata
         Me.lblRname = New System.Windows.Forms.Label()
         Me.lblRName1 = New System.Windows.Forms.Label()
         Me.lbRData = New System.Windows.Forms.TableLayoutPanel()
-        Me.MolecularWeightValueLabel = New System.Windows.Forms.Label()
+        Me.MolecularWeightLabel = New System.Windows.Forms.Label()
         Me.lblTtrip = New System.Windows.Forms.Label()
-        Me.BoilingTemperatureLabel = New System.Windows.Forms.Label()
-        Me.lblsTtrip = New System.Windows.Forms.Label()
         Me.BoilingTemperatureValueLabel = New System.Windows.Forms.Label()
-        Me.CriticalPressureValueLabel = New System.Windows.Forms.Label()
-        Me.CriticalTemperatureValueLabel = New System.Windows.Forms.Label()
-        Me.CriticalDensityLabel = New System.Windows.Forms.Label()
+        Me.lblsTtrip = New System.Windows.Forms.Label()
+        Me.BoilingTemperatureLabel = New System.Windows.Forms.Label()
         Me.CriticalPressureLabel = New System.Windows.Forms.Label()
         Me.CriticalTemperatureLabel = New System.Windows.Forms.Label()
-        Me.MolecularWeightLabel = New System.Windows.Forms.Label()
         Me.CriticalDensityValueLabel = New System.Windows.Forms.Label()
+        Me.CriticalPressureValueLabel = New System.Windows.Forms.Label()
+        Me.CriticalTemperatureValueLabel = New System.Windows.Forms.Label()
+        Me.MolecularWeightValueLabel = New System.Windows.Forms.Label()
+        Me.CriticalDensityLabel = New System.Windows.Forms.Label()
         Me.lblSEdata = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.lblSEdata1 = New System.Windows.Forms.Label()
@@ -89,18 +89,18 @@ Partial Class frmRdata
         Me.lbRData.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 20.948616!))
         Me.lbRData.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 18.972332!))
         Me.lbRData.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 21.73913!))
-        Me.lbRData.Controls.Add(Me.MolecularWeightValueLabel, 0, 0)
+        Me.lbRData.Controls.Add(Me.MolecularWeightLabel, 0, 0)
         Me.lbRData.Controls.Add(Me.lblTtrip, 5, 1)
-        Me.lbRData.Controls.Add(Me.BoilingTemperatureLabel, 4, 1)
+        Me.lbRData.Controls.Add(Me.BoilingTemperatureValueLabel, 4, 1)
         Me.lbRData.Controls.Add(Me.lblsTtrip, 5, 0)
-        Me.lbRData.Controls.Add(Me.BoilingTemperatureValueLabel, 4, 0)
-        Me.lbRData.Controls.Add(Me.CriticalPressureValueLabel, 2, 0)
-        Me.lbRData.Controls.Add(Me.CriticalTemperatureValueLabel, 1, 0)
-        Me.lbRData.Controls.Add(Me.CriticalDensityLabel, 3, 1)
-        Me.lbRData.Controls.Add(Me.CriticalPressureLabel, 2, 1)
-        Me.lbRData.Controls.Add(Me.CriticalTemperatureLabel, 1, 1)
-        Me.lbRData.Controls.Add(Me.MolecularWeightLabel, 0, 1)
-        Me.lbRData.Controls.Add(Me.CriticalDensityValueLabel, 3, 0)
+        Me.lbRData.Controls.Add(Me.BoilingTemperatureLabel, 4, 0)
+        Me.lbRData.Controls.Add(Me.CriticalPressureLabel, 2, 0)
+        Me.lbRData.Controls.Add(Me.CriticalTemperatureLabel, 1, 0)
+        Me.lbRData.Controls.Add(Me.CriticalDensityValueLabel, 3, 1)
+        Me.lbRData.Controls.Add(Me.CriticalPressureValueLabel, 2, 1)
+        Me.lbRData.Controls.Add(Me.CriticalTemperatureValueLabel, 1, 1)
+        Me.lbRData.Controls.Add(Me.MolecularWeightValueLabel, 0, 1)
+        Me.lbRData.Controls.Add(Me.CriticalDensityLabel, 3, 0)
         Me.lbRData.Location = New System.Drawing.Point(20, 152)
         Me.lbRData.Margin = New System.Windows.Forms.Padding(0)
         Me.lbRData.Name = "lbRData"
@@ -110,15 +110,15 @@ Partial Class frmRdata
         Me.lbRData.Size = New System.Drawing.Size(612, 48)
         Me.lbRData.TabIndex = 3
         '
-        'MolecularWeightValueLabel
+        'MolecularWeightLabel
         '
-        Me.MolecularWeightValueLabel.AutoSize = True
-        Me.MolecularWeightValueLabel.Location = New System.Drawing.Point(4, 0)
-        Me.MolecularWeightValueLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.MolecularWeightValueLabel.Name = "MolecularWeightValueLabel"
-        Me.MolecularWeightValueLabel.Size = New System.Drawing.Size(41, 15)
-        Me.MolecularWeightValueLabel.TabIndex = 15
-        Me.MolecularWeightValueLabel.Text = "Label1"
+        Me.MolecularWeightLabel.AutoSize = True
+        Me.MolecularWeightLabel.Location = New System.Drawing.Point(4, 0)
+        Me.MolecularWeightLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.MolecularWeightLabel.Name = "MolecularWeightLabel"
+        Me.MolecularWeightLabel.Size = New System.Drawing.Size(41, 15)
+        Me.MolecularWeightLabel.TabIndex = 15
+        Me.MolecularWeightLabel.Text = "Label1"
         '
         'lblTtrip
         '
@@ -130,15 +130,15 @@ Partial Class frmRdata
         Me.lblTtrip.TabIndex = 14
         Me.lblTtrip.Text = "Label1"
         '
-        'BoilingTemperatureLabel
+        'BoilingTemperatureValueLabel
         '
-        Me.BoilingTemperatureLabel.AutoSize = True
-        Me.BoilingTemperatureLabel.Location = New System.Drawing.Point(400, 24)
-        Me.BoilingTemperatureLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.BoilingTemperatureLabel.Name = "BoilingTemperatureLabel"
-        Me.BoilingTemperatureLabel.Size = New System.Drawing.Size(41, 15)
-        Me.BoilingTemperatureLabel.TabIndex = 14
-        Me.BoilingTemperatureLabel.Text = "Label1"
+        Me.BoilingTemperatureValueLabel.AutoSize = True
+        Me.BoilingTemperatureValueLabel.Location = New System.Drawing.Point(400, 24)
+        Me.BoilingTemperatureValueLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.BoilingTemperatureValueLabel.Name = "BoilingTemperatureValueLabel"
+        Me.BoilingTemperatureValueLabel.Size = New System.Drawing.Size(41, 15)
+        Me.BoilingTemperatureValueLabel.TabIndex = 14
+        Me.BoilingTemperatureValueLabel.Text = "Label1"
         '
         'lblsTtrip
         '
@@ -150,85 +150,85 @@ Partial Class frmRdata
         Me.lblsTtrip.TabIndex = 13
         Me.lblsTtrip.Text = "Label1"
         '
-        'BoilingTemperatureValueLabel
+        'BoilingTemperatureLabel
         '
-        Me.BoilingTemperatureValueLabel.AutoSize = True
-        Me.BoilingTemperatureValueLabel.Location = New System.Drawing.Point(400, 0)
-        Me.BoilingTemperatureValueLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.BoilingTemperatureValueLabel.Name = "BoilingTemperatureValueLabel"
-        Me.BoilingTemperatureValueLabel.Size = New System.Drawing.Size(41, 15)
-        Me.BoilingTemperatureValueLabel.TabIndex = 13
-        Me.BoilingTemperatureValueLabel.Text = "Label1"
-        '
-        'CriticalPressureValueLabel
-        '
-        Me.CriticalPressureValueLabel.AutoSize = True
-        Me.CriticalPressureValueLabel.Location = New System.Drawing.Point(189, 0)
-        Me.CriticalPressureValueLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.CriticalPressureValueLabel.Name = "CriticalPressureValueLabel"
-        Me.CriticalPressureValueLabel.Size = New System.Drawing.Size(41, 15)
-        Me.CriticalPressureValueLabel.TabIndex = 9
-        Me.CriticalPressureValueLabel.Text = "Label1"
-        '
-        'CriticalTemperatureValueLabel
-        '
-        Me.CriticalTemperatureValueLabel.AutoSize = True
-        Me.CriticalTemperatureValueLabel.Location = New System.Drawing.Point(90, 0)
-        Me.CriticalTemperatureValueLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.CriticalTemperatureValueLabel.Name = "CriticalTemperatureValueLabel"
-        Me.CriticalTemperatureValueLabel.Size = New System.Drawing.Size(41, 15)
-        Me.CriticalTemperatureValueLabel.TabIndex = 7
-        Me.CriticalTemperatureValueLabel.Text = "Label1"
-        '
-        'CriticalDensityLabel
-        '
-        Me.CriticalDensityLabel.AutoSize = True
-        Me.CriticalDensityLabel.Location = New System.Drawing.Point(290, 24)
-        Me.CriticalDensityLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.CriticalDensityLabel.Name = "CriticalDensityLabel"
-        Me.CriticalDensityLabel.Size = New System.Drawing.Size(41, 15)
-        Me.CriticalDensityLabel.TabIndex = 11
-        Me.CriticalDensityLabel.Text = "Label1"
+        Me.BoilingTemperatureLabel.AutoSize = True
+        Me.BoilingTemperatureLabel.Location = New System.Drawing.Point(400, 0)
+        Me.BoilingTemperatureLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.BoilingTemperatureLabel.Name = "BoilingTemperatureLabel"
+        Me.BoilingTemperatureLabel.Size = New System.Drawing.Size(41, 15)
+        Me.BoilingTemperatureLabel.TabIndex = 13
+        Me.BoilingTemperatureLabel.Text = "Label1"
         '
         'CriticalPressureLabel
         '
         Me.CriticalPressureLabel.AutoSize = True
-        Me.CriticalPressureLabel.Location = New System.Drawing.Point(189, 24)
+        Me.CriticalPressureLabel.Location = New System.Drawing.Point(189, 0)
         Me.CriticalPressureLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.CriticalPressureLabel.Name = "CriticalPressureLabel"
         Me.CriticalPressureLabel.Size = New System.Drawing.Size(41, 15)
-        Me.CriticalPressureLabel.TabIndex = 10
+        Me.CriticalPressureLabel.TabIndex = 9
         Me.CriticalPressureLabel.Text = "Label1"
         '
         'CriticalTemperatureLabel
         '
         Me.CriticalTemperatureLabel.AutoSize = True
-        Me.CriticalTemperatureLabel.Location = New System.Drawing.Point(90, 24)
+        Me.CriticalTemperatureLabel.Location = New System.Drawing.Point(90, 0)
         Me.CriticalTemperatureLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.CriticalTemperatureLabel.Name = "CriticalTemperatureLabel"
         Me.CriticalTemperatureLabel.Size = New System.Drawing.Size(41, 15)
-        Me.CriticalTemperatureLabel.TabIndex = 8
+        Me.CriticalTemperatureLabel.TabIndex = 7
         Me.CriticalTemperatureLabel.Text = "Label1"
-        '
-        'MolecularWeightLabel
-        '
-        Me.MolecularWeightLabel.AutoSize = True
-        Me.MolecularWeightLabel.Location = New System.Drawing.Point(4, 24)
-        Me.MolecularWeightLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.MolecularWeightLabel.Name = "MolecularWeightLabel"
-        Me.MolecularWeightLabel.Size = New System.Drawing.Size(41, 15)
-        Me.MolecularWeightLabel.TabIndex = 16
-        Me.MolecularWeightLabel.Text = "Label1"
         '
         'CriticalDensityValueLabel
         '
         Me.CriticalDensityValueLabel.AutoSize = True
-        Me.CriticalDensityValueLabel.Location = New System.Drawing.Point(290, 0)
+        Me.CriticalDensityValueLabel.Location = New System.Drawing.Point(290, 24)
         Me.CriticalDensityValueLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.CriticalDensityValueLabel.Name = "CriticalDensityValueLabel"
         Me.CriticalDensityValueLabel.Size = New System.Drawing.Size(41, 15)
-        Me.CriticalDensityValueLabel.TabIndex = 12
+        Me.CriticalDensityValueLabel.TabIndex = 11
         Me.CriticalDensityValueLabel.Text = "Label1"
+        '
+        'CriticalPressureValueLabel
+        '
+        Me.CriticalPressureValueLabel.AutoSize = True
+        Me.CriticalPressureValueLabel.Location = New System.Drawing.Point(189, 24)
+        Me.CriticalPressureValueLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.CriticalPressureValueLabel.Name = "CriticalPressureValueLabel"
+        Me.CriticalPressureValueLabel.Size = New System.Drawing.Size(41, 15)
+        Me.CriticalPressureValueLabel.TabIndex = 10
+        Me.CriticalPressureValueLabel.Text = "Label1"
+        '
+        'CriticalTemperatureValueLabel
+        '
+        Me.CriticalTemperatureValueLabel.AutoSize = True
+        Me.CriticalTemperatureValueLabel.Location = New System.Drawing.Point(90, 24)
+        Me.CriticalTemperatureValueLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.CriticalTemperatureValueLabel.Name = "CriticalTemperatureValueLabel"
+        Me.CriticalTemperatureValueLabel.Size = New System.Drawing.Size(41, 15)
+        Me.CriticalTemperatureValueLabel.TabIndex = 8
+        Me.CriticalTemperatureValueLabel.Text = "Label1"
+        '
+        'MolecularWeightValueLabel
+        '
+        Me.MolecularWeightValueLabel.AutoSize = True
+        Me.MolecularWeightValueLabel.Location = New System.Drawing.Point(4, 24)
+        Me.MolecularWeightValueLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.MolecularWeightValueLabel.Name = "MolecularWeightValueLabel"
+        Me.MolecularWeightValueLabel.Size = New System.Drawing.Size(41, 15)
+        Me.MolecularWeightValueLabel.TabIndex = 16
+        Me.MolecularWeightValueLabel.Text = "Label1"
+        '
+        'CriticalDensityLabel
+        '
+        Me.CriticalDensityLabel.AutoSize = True
+        Me.CriticalDensityLabel.Location = New System.Drawing.Point(290, 0)
+        Me.CriticalDensityLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.CriticalDensityLabel.Name = "CriticalDensityLabel"
+        Me.CriticalDensityLabel.Size = New System.Drawing.Size(41, 15)
+        Me.CriticalDensityLabel.TabIndex = 12
+        Me.CriticalDensityLabel.Text = "Label1"
         '
         'lblSEdata
         '
@@ -321,18 +321,18 @@ Partial Class frmRdata
     Friend WithEvents lblSEdata As Label
     Friend WithEvents Label2 As Label
     Friend WithEvents lblSEdata1 As Label
-    Friend WithEvents CriticalTemperatureValueLabel As Label
+    Friend WithEvents CriticalTemperatureLabel As Label
     Friend WithEvents lblsTtrip As Label
-    Friend WithEvents BoilingTemperatureValueLabel As Label
-    Friend WithEvents CriticalDensityValueLabel As Label
-    Friend WithEvents CriticalPressureValueLabel As Label
+    Friend WithEvents BoilingTemperatureLabel As Label
+    Friend WithEvents CriticalDensityLabel As Label
+    Friend WithEvents CriticalPressureLabel As Label
     Friend WithEvents lblrefer As Label
     Friend WithEvents txtReferx As TextBox
     Friend WithEvents lblTtrip As Label
-    Friend WithEvents BoilingTemperatureLabel As Label
-    Friend WithEvents CriticalTemperatureLabel As Label
-    Friend WithEvents CriticalDensityLabel As Label
-    Friend WithEvents CriticalPressureLabel As Label
-    Friend WithEvents MolecularWeightLabel As Label
+    Friend WithEvents BoilingTemperatureValueLabel As Label
+    Friend WithEvents CriticalTemperatureValueLabel As Label
+    Friend WithEvents CriticalDensityValueLabel As Label
+    Friend WithEvents CriticalPressureValueLabel As Label
     Friend WithEvents MolecularWeightValueLabel As Label
+    Friend WithEvents MolecularWeightLabel As Label
 End Class

@@ -139,22 +139,22 @@ Module mdlEnv
         rText = rText & "    ASHRAE分類：" & sData(7)
 
         frmRdata.lblSEdata1.Text = rText
-        frmRdata.MolecularWeightValueLabel.Text = "分子量" : frmRdata.MolecularWeightLabel.Text = MolarMass
+        frmRdata.MolecularWeightLabel.Text = "分子量" : frmRdata.MolecularWeightValueLabel.Text = MolarMass
 
         '==物性表示フォームへ表示
-        frmRdata.CriticalTemperatureValueLabel.Text = "臨界温度(" & sTunit & ")"
-        frmRdata.CriticalPressureValueLabel.Text = "臨界圧力(" & sPunit & ")"
-        frmRdata.CriticalDensityValueLabel.Text = "臨界密度(" & sEunit & "/㎥)"
-        frmRdata.BoilingTemperatureValueLabel.Text = "標準沸点(" & sTunit & ")"
+        frmRdata.CriticalTemperatureLabel.Text = "臨界温度(" & sTunit & ")"
+        frmRdata.CriticalPressureLabel.Text = "臨界圧力(" & sPunit & ")"
+        frmRdata.CriticalDensityLabel.Text = "臨界密度(" & sEunit & "/㎥)"
+        frmRdata.BoilingTemperatureLabel.Text = "標準沸点(" & sTunit & ")"
         frmRdata.lblsTtrip.Text = " 三重点(" & sTunit & ")"
 
         ' Temperatures are held in K; with ℃ selected, 374.21 K shows as 101.06. The leading 0
         ' pads values under 10 in magnitude, so 5.2 shows as "05.2".
-        frmRdata.CriticalTemperatureLabel.Text = (CriticalTemperature - cTunit).ToString("0#.###")
+        frmRdata.CriticalTemperatureValueLabel.Text = (CriticalTemperature - cTunit).ToString("0#.###")
         ' No format string here, so the full stored precision is shown.
-        frmRdata.CriticalPressureLabel.Text = (CriticalPressure / cPunit)
-        frmRdata.CriticalDensityLabel.Text = (CriticalDensity * cEunit).ToString("#0.##")
-        frmRdata.BoilingTemperatureLabel.Text = (BoilingTemperature - cTunit).ToString("0#.###")
+        frmRdata.CriticalPressureValueLabel.Text = (CriticalPressure / cPunit)
+        frmRdata.CriticalDensityValueLabel.Text = (CriticalDensity * cEunit).ToString("#0.##")
+        frmRdata.BoilingTemperatureValueLabel.Text = (BoilingTemperature - cTunit).ToString("0#.###")
 
         ' -999 marks a refrigerant with no triple-point value.
         If Ttrip <> -999 Then
