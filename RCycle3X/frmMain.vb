@@ -10,7 +10,7 @@ Public Class frmMain
     ''' </summary>
     Dim subProp As New PPropLib3.clsPProp3()
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         sTunit = My.Settings._sTunit
         sPunit = My.Settings._sPunit
@@ -129,7 +129,7 @@ Public Class frmMain
     ''' and appends COP, capacities and seven state points. A blank or non-numeric field stops with
     ''' a message before any calculation.
     ''' </summary>
-    Private Sub btnCyc_Click_1(sender As Object, e As EventArgs) Handles btnCyc.Click
+    Private Sub btnCyc_Click(sender As Object, e As EventArgs) Handles btnCyc.Click
         Dim Pco As Double, Pei As Double, SCo As Double, SHi As Double
         Dim Nins As Integer, Nouts As Integer, Ncmp As Integer, Nsub As Integer, Nsh As Integer
         Dim Ph As Double, Pl As Double,
@@ -304,7 +304,7 @@ Public Class frmMain
     ''' Estimates properties from two given state values, or from one for saturation. Phase is
     ''' decided first, then that phase's values are appended to rtxtAns1.
     ''' </summary>
-    Private Sub btnCal1_Click_1(sender As Object, e As EventArgs) Handles btnCal.Click
+    Private Sub btnCal_Click(sender As Object, e As EventArgs) Handles btnCal.Click
         '物性推算枠の設定----------------------------------------
         Dim Din1 As Double, Din2 As Double, Pr As String
         Dim Pn As Double, Tn As Double, Dr As Double, Hn As Double, Sn As Double

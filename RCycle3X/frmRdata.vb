@@ -24,7 +24,7 @@ Public Class frmRdata
 
     End Sub
 
-    Private Sub TableLayoutPanel2_Paint(sender As Object, e As PaintEventArgs) Handles lbRData.Paint
+    Private Sub lbRData_Paint(sender As Object, e As PaintEventArgs) Handles lbRData.Paint
 
     End Sub
 End Class
