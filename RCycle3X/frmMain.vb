@@ -404,7 +404,7 @@ Public Class frmMain
             Case "P" '圧力入力（飽和状態）
                 StrOut = "【" & RegistryNumber & "】 圧力基準飽和　　P=" & Pn / cPunit & " " & sPunit & vbCrLf
 
-                rtxtAns1.AppendText(Environment.NewLine & StrOut.ToString) '読み込んで判定
+                rtxtAns1.AppendText(Environment.NewLine & StrOut) '読み込んで判定
 
                 If (Pn > SecondaryCriticalPressure) Then '臨界点
                     rtxtAns1.SelectedText = "   臨界圧力(" & CriticalPressure.ToString("#####0.0 kPa") & ")以下を入力してください" & vbCrLf
@@ -441,7 +441,7 @@ Public Class frmMain
 
             Case "T" '温度入力（飽和状態）
                 StrOut = "【" & RegistryNumber & "】 温度基準飽和　　T=" & Tn - cTunit & " " & sTunit & vbCrLf
-                rtxtAns1.AppendText(Environment.NewLine & StrOut.ToString) '読み込んで判定
+                rtxtAns1.AppendText(Environment.NewLine & StrOut) '読み込んで判定
 
                 If (Tn > CriticalTemperature) Then '臨界点
                     rtxtAns1.SelectedText = "   臨界温度(" & (CriticalTemperature - cTunit).ToString("#####0.00") & sTunit & ")以下を入力してください" & vbCrLf
@@ -472,7 +472,7 @@ Public Class frmMain
 
             Case "TD" '温度、密度入力
                 StrOut = "【" & RegistryNumber & "】 T=" & Tn - cTunit & " " & sTunit & "  ρ=" & Din2 & " " & sEunit & "/㎥" & vbCrLf
-                rtxtAns1.AppendText(Environment.NewLine & StrOut.ToString) '読み込んで判定
+                rtxtAns1.AppendText(Environment.NewLine & StrOut) '読み込んで判定
 
                 ' Density is compared with the saturated densities at Tn. Denser than liquid is
                 ' liquid, thinner than vapour is vapour, and anything between is two-phase. The
@@ -525,7 +525,7 @@ Public Class frmMain
 
             Case "PT" '圧力、温度入力
                 StrOut = "【" & RegistryNumber & "】 P=" & Din1 & " " & sPunit & "   T=" & Din2 & " " & sTunit & vbCrLf
-                rtxtAns1.AppendText(Environment.NewLine & StrOut.ToString) '読み込んで判定
+                rtxtAns1.AppendText(Environment.NewLine & StrOut) '読み込んで判定
 
                 ' At a given temperature, a pressure at or below PV is vapour and one at or above
                 ' PL is liquid. Two-phase needs PV < Pn < PL. Bubble and dew pressures coincide
@@ -575,7 +575,7 @@ Public Class frmMain
 
             Case "PD" '圧力、密度入力
                 StrOut = "【" & RegistryNumber & "】 P=" & Din1 & " " & sPunit & "  ρ=" & Din2 & " " & sEunit & "/㎥" & vbCrLf
-                rtxtAns1.AppendText(Environment.NewLine & StrOut.ToString) '読み込んで判定
+                rtxtAns1.AppendText(Environment.NewLine & StrOut) '読み込んで判定
 
                 ' The threshold here is Pceos. PH and PS use CriticalPressure, TD and PT use
                 ' Tceos, and TH and TS use CriticalTemperature.
@@ -626,7 +626,7 @@ Public Class frmMain
 
             Case "PH" '圧力、エンタルピー入力
                 StrOut = "【" & RegistryNumber & "】 P=" & Din1 & " " & sPunit & "   H=" & Din2 & " kJ/" & sEunit & vbCrLf
-                rtxtAns1.AppendText(Environment.NewLine & StrOut.ToString) '読み込んで判定
+                rtxtAns1.AppendText(Environment.NewLine & StrOut) '読み込んで判定
 
                 ' Enthalpy below saturated liquid is liquid, at or above saturated vapour is
                 ' vapour, and anything between is two-phase.
@@ -676,7 +676,7 @@ Public Class frmMain
 
             Case "PS" '圧力、エントロピー入力
                 StrOut = "【" & RegistryNumber & "】 P=" & Din1 & " " & sPunit & "   S=" & Din2 & " kJ/" & sEunit & "K" & vbCrLf
-                rtxtAns1.AppendText(Environment.NewLine & StrOut.ToString) '読み込んで判定
+                rtxtAns1.AppendText(Environment.NewLine & StrOut) '読み込んで判定
 
                 If (Pn < CriticalPressure) Then
                     Call subProp.FTsat_P(Pn, TL, TV, DL, DV)
@@ -725,7 +725,7 @@ Public Class frmMain
 
             Case "TH" '温度、エンタルピー入力
                 StrOut = "【" & RegistryNumber & "】 T=" & Din1 & " " & sTunit & "   H=" & Din2 & " kJ/" & sEunit & vbCrLf
-                rtxtAns1.AppendText(Environment.NewLine & StrOut.ToString) '読み込んで判定
+                rtxtAns1.AppendText(Environment.NewLine & StrOut) '読み込んで判定
 
                 If (Tn < CriticalTemperature) Then
                     Call subProp.FPsat_T(Tn, PL, PV, DL, DV)
@@ -775,7 +775,7 @@ Public Class frmMain
             Case "TS" '温度、エントロピー入力
 
                 StrOut = "【" & RegistryNumber & "】 T=" & Din1 & " " & sTunit & "   S=" & Din2 & "kJ/" & sEunit & "K" & vbCrLf
-                rtxtAns1.AppendText(Environment.NewLine & StrOut.ToString) '読み込んで判定
+                rtxtAns1.AppendText(Environment.NewLine & StrOut) '読み込んで判定
 
                 If (Tn < CriticalTemperature) Then
                     Call subProp.FPsat_T(Tn, PL, PV, DL, DV)

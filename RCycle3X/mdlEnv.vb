@@ -96,7 +96,6 @@ Module mdlEnv
         Dim sData(7) As String
         Dim nData(15) As Double
         Dim Estate(10, 4) As String
-        Dim Vsc(12) As String
         Dim rText As String
 
         ' FData fills the arrays by reference; only the first Citems rows of Estate are read

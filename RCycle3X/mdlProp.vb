@@ -54,7 +54,6 @@ Module mdlProp
                 ByRef TK() As Double, ByRef PK() As Double, ByRef D() As Double,
                 ByRef H() As Double, ByRef S() As Double, ByRef Cp() As Double,
                 ByRef Cv() As Double, ByRef XQ As Double)
-        Dim sCalx(3) As String
         Dim Wdmy As Double
         Dim idum As Integer
         Dim state As Integer
@@ -406,7 +405,7 @@ Module mdlProp
         ' -999 in any argument leaves that field out of the line.
         If PK <> -999 Then
             sLine = "P ="
-            Dim sPP As String = (PK / cPunit).ToString("g5").ToString
+            Dim sPP As String = (PK / cPunit).ToString("g5")
             sLine = (sLine & sPP & " " & sPunit & "          ").Substring(0, 18)
         End If
         If TK <> -999 Then

@@ -423,10 +423,8 @@ Module mdlRCycle
     ''' "1234.6", 56.7 gives "56.700" and 0.5 gives "0.5000".
     ''' </summary>
     Public Function FsP(ByRef PK As Double) As String
-        Dim PR As Double, y As Double
+        Dim PR As Double
         PR = PK / cPunit
-        y = PR.ToString("0.000E-0")
-        FsP = y.ToString
         If PR >= 10000 Then
             FsP = PR.ToString("000000")
         ElseIf PR >= 1000 Then
